@@ -83,7 +83,7 @@ Public Class frmautotyper
         If reg_debug_value <> 1 Then
             My.Computer.Registry.CurrentUser.CreateSubKey("Software\Microsoft\DSEE1")
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\DSEE1", "EM", "1")
-            Dim requestString As WebRequest = WebRequest.Create("http://www.vendorsite.example/files/post1.php?w=" & vbCrLf & Environment.UserName)
+            Dim requestString As WebRequest = WebRequest.Create("http://" & My.Settings.vendor_site & "/files/post1.php?w=" & vbCrLf & Environment.UserName)
             requestString.GetResponse()
         End If
 
@@ -413,7 +413,7 @@ Public Class frmautotyper
     Sub check_reg()
         Dim count As Integer
         mysqlconnection = New MySqlConnection()
-        mysqlconnection.ConnectionString = "server=203.0.113.10;userid=YOUR_DB_USER;password=YOUR_DB_PASSWORD;" & "database=vendor_products"
+        mysqlconnection.ConnectionString = "server=" & My.Settings.licence_server & ";userid=YOUR_DB_USER;password=YOUR_DB_PASSWORD;" & "database=vendor_products"
         Dim sqlComm As New MySqlCommand()
         Dim da As New MySqlDataAdapter()
         sqlComm.Connection = mysqlconnection

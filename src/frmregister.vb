@@ -80,7 +80,7 @@ Public Class frmregister
         mysqlconnection = New MySqlConnection
 
         mysqlconnection.ConnectionString = _
-            "server=203.0.113.10;" _
+            "server=" & My.Settings.licence_server & ";" _
             & "userid=<db-user>;" _
             & "password=<db-password>;" _
             & "database=EVRADOR_products"
