@@ -14,7 +14,7 @@ Public Class frmautotyper
         Winkey = &H8
     End Enum
     Dim i, j, k, m As Integer
-    Dim id_unique1 As Integer
+    Dim id_unique, id_unique1 As Integer
     Dim str As String
     Public reg_count_finished As Integer
     Public reg_completed As Integer
@@ -42,7 +42,7 @@ Public Class frmautotyper
             Timer2.Stop()
         Else
             Timer2.Stop()
-            id_unique1 = hotkeyID
+            id_unique = hotkeyID
 
             Sleep(1)
 
@@ -191,7 +191,7 @@ Public Class frmautotyper
         If buf_enable = True Then
 
 
-            If id_unique1 = -1 Then
+            If id_unique = -1 Then
                 Timer2.Stop()
             Else
                 Dim ii As Integer
@@ -200,7 +200,7 @@ Public Class frmautotyper
                 fnd1 = False
                 For Each row As DataGridViewRow In dgtext.Rows
 
-                    If row.Cells("ID").Value = id_unique1 Then
+                    If row.Cells("ID").Value = id_unique Then
                         ii = row.Index
                         ns = ii.ToString
                         id_unique1 = ns
