@@ -43,6 +43,7 @@ Public Class frmautotyper
         Else
             Timer2.Stop()
             id_unique = hotkeyID
+            i = 0
 
             Sleep(1)
 
