@@ -164,7 +164,7 @@ Public Class frmautotyper
             End If
 
             If ds1.Tables(0).Rows(i)("hot_control") = True And ds1.Tables(0).Rows(i)("hot_shift") = True And ds1.Tables(0).Rows(i)("hot_alt") = True Then
-                RegisterHotKey(Me.Handle, ds1.Tables(0).Rows(i)("ID"), 262150, Asc(ds1.Tables(0).Rows(i)("short_cut")))
+                RegisterHotKey(Me.Handle, ds1.Tables(0).Rows(i)("ID"), KeyModifier.Control Or KeyModifier.Shift Or KeyModifier.Alt, Asc(ds1.Tables(0).Rows(i)("short_cut")))
             End If
             If ds1.Tables(0).Rows(i)("hot_control") = False And ds1.Tables(0).Rows(i)("hot_shift") = False And ds1.Tables(0).Rows(i)("hot_alt") = False Then
                 RegisterHotKey(Me.Handle, ds1.Tables(0).Rows(i)("ID"), KeyModifier.None, vkey)
@@ -658,7 +658,7 @@ next_trial:
             End If
 
             If ds1.Tables(0).Rows(i)("hot_control") = True And ds1.Tables(0).Rows(i)("hot_shift") = True And ds1.Tables(0).Rows(i)("hot_alt") = True Then
-                RegisterHotKey(Me.Handle, ds1.Tables(0).Rows(i)("ID"), 262150, Asc(ds1.Tables(0).Rows(i)("short_cut")))
+                RegisterHotKey(Me.Handle, ds1.Tables(0).Rows(i)("ID"), KeyModifier.Control Or KeyModifier.Shift Or KeyModifier.Alt, Asc(ds1.Tables(0).Rows(i)("short_cut")))
             End If
             If ds1.Tables(0).Rows(i)("hot_control") = False And ds1.Tables(0).Rows(i)("hot_shift") = False And ds1.Tables(0).Rows(i)("hot_alt") = False Then
                 RegisterHotKey(Me.Handle, ds1.Tables(0).Rows(i)("ID"), KeyModifier.None, vkey)
