@@ -11,3 +11,7 @@ fi
 
 # The vendor site, which takes the first-start notice (My.Settings.vendor_site).
 pgrep -f vendor_site.py >/dev/null || { python3 "$stubs/vendor_site.py" 8088 /tmp/autotyper-vendor-site.log >/dev/null 2>&1 & sleep 1; }
+
+# The licence server (My.Settings.licence_server): MariaDB with licence_server.sql.
+mysqladmin ping >/dev/null 2>&1 || service mariadb start >/dev/null
+mysql < "$stubs/licence_server.sql"
