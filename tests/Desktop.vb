@@ -82,6 +82,7 @@ Module Desktop
                                  Return found IsNot Nothing
                              End Function)
         Assert.True(showed, GetType(T).Name & " did not show")
+        Thread.Sleep(150) ' a dialog shows before its modal loop runs
         Return found
     End Function
 
@@ -92,18 +93,21 @@ Module Desktop
     ''' <summary>The text of the message box that shows; the box is closed.</summary>
     Function Message() As String
         Dim box = Shown(Of Form)(Function(f) f.GetType().Name = "MessageBoxForm")
-        Return RunUi(Function()
+        Dim shownText = RunUi(Function()
                          Dim text = box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)
                          box.Close()
                          Return text
                      End Function)
+        ' The step that showed it goes on once its modal loop has ended.
+        If started.Count > 0 Then Assert.True(WaitFor(Function() started.Last().IsCompleted))
+        Return shownText
     End Function
 
     ''' <summary>
     ''' Opens the main window as My.Application does, after closing what a test left open; fresh
     ''' gives it a new database in the working folder, firstStart makes it the very first start.
     ''' </summary>
-    Function OpenMain(Optional ByVal fresh As Boolean = True, Optional ByVal firstStart As Boolean = False) As frmautotyper
+    Function OpenMain(Optional ByVal fresh As Boolean = True, Optional ByVal firstStart As Boolean = False, Optional ByVal show As Boolean = True) As frmautotyper
         RunUi(Sub()
                   For Each open In Application.OpenForms.Cast(Of Form).ToList()
                       open.Close()
@@ -112,6 +116,7 @@ Module Desktop
         Settle()
         If fresh Then IO.File.Delete("autotyper.accdb")
         If firstStart Then My.Computer.Registry.CurrentUser.CreateSubKey("Software\Microsoft\DSEE1").DeleteValue("EM", False)
+        If Not show Then Return Nothing
         Return RunUi(Function()
                          Dim main = Global.autotyper.My.MyProject.Forms.frmautotyper
                          main.Show()
