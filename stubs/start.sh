@@ -2,11 +2,13 @@
 # Source it (". stubs/start.sh"), so that DISPLAY stays set where it starts a desktop.
 stubs=$(cd "$(dirname "${BASH_SOURCE[0]}")" && pwd)
 
-# The Windows desktop: where there is no display, Xvfb with the openbox window manager.
+# The Windows desktop: where there is no display, Xvfb with the openbox window manager and a
+# system tray (trayer).
 if [ -z "$DISPLAY" ]; then
     export DISPLAY=:99
     [ -e /tmp/.X11-unix/X99 ] || { Xvfb :99 -screen 0 1280x1024x24 >/dev/null 2>&1 & sleep 2; }
     pgrep -x openbox >/dev/null || { openbox >/dev/null 2>&1 & sleep 1; }
+    pgrep -x trayer >/dev/null || { trayer --edge bottom --align right --widthtype request --height 24 >/dev/null 2>&1 & sleep 1; }
 fi
 
 # The vendor site, which takes the first-start notice (My.Settings.vendor_site).
