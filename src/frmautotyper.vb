@@ -400,7 +400,6 @@ Public Class frmautotyper
 
     Private Sub btnminimize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnminimize.Click
         Me.WindowState = FormWindowState.Minimized
-        If Me.WindowState = FormWindowState.Minimized Then
             NotifyIcon1.Visible = True
             NotifyIcon1.Icon = SystemIcons.Application
             NotifyIcon1.BalloonTipIcon = ToolTipIcon.Info
@@ -409,7 +408,6 @@ Public Class frmautotyper
             NotifyIcon1.ShowBalloonTip(50000)
             Me.Hide()
             Me.ShowInTaskbar = True
-        End If
     End Sub
     Sub check_reg()
         Dim count As Integer
