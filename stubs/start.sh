@@ -6,7 +6,10 @@ stubs=$(cd "$(dirname "${BASH_SOURCE[0]}")" && pwd)
 # system tray (trayer).
 if [ -z "$DISPLAY" ]; then
     export DISPLAY=:99
-    [ -e /tmp/.X11-unix/X99 ] || { Xvfb :99 -screen 0 1280x1024x24 >/dev/null 2>&1 & sleep 2; }
+    xdotool getdisplaygeometry >/dev/null 2>&1 || {
+        rm -f /tmp/.X99-lock /tmp/.X11-unix/X99
+        Xvfb :99 -screen 0 1280x1024x24 >/dev/null 2>&1 & sleep 2
+    }
     pgrep -x openbox >/dev/null || { openbox >/dev/null 2>&1 & sleep 1; }
     pgrep -x trayer >/dev/null || { trayer --edge bottom --align right --widthtype request --height 24 >/dev/null 2>&1 & sleep 1; }
 fi

@@ -28,6 +28,9 @@ Public Class TalkerTrayTests
         Dim main = OpenMain()
         RunUi(Sub() main.btnminimize.PerformClick())
         Assert.True(WaitFor(Function() Not main.Visible AndAlso main.NotifyIcon1.Visible))
-        RunUi(Sub() main.Close())
+        RunUi(Sub()
+                  main.NotifyIcon1.Visible = False
+                  main.Close()
+              End Sub)
     End Sub
 End Class
