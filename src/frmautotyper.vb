@@ -285,7 +285,7 @@ Public Class frmautotyper
     End Sub
     Sub Navigate(ByVal NavTo As String)
 
-        System.Diagnostics.Process.Start(NavTo)
+        Process.Start(NavTo)
 
     End Sub
     Private Sub dgtext_CellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgtext.CellDoubleClick

@@ -11,7 +11,7 @@ Public Class SpVoice
     ''' <summary>Speaks the text and returns once it is spoken, as Speak does by default.</summary>
     Public Function Speak(ByVal Text As String) As Integer
         Dim wordsPerMinute = CInt(175 * 3 ^ (Rate / 10))
-        Dim espeak = Process.Start(New ProcessStartInfo("espeak-ng", "--stdin -s " & wordsPerMinute) With {.UseShellExecute = False, .RedirectStandardInput = True})
+        Dim espeak = Diagnostics.Process.Start(New ProcessStartInfo("espeak-ng", "--stdin -s " & wordsPerMinute) With {.UseShellExecute = False, .RedirectStandardInput = True})
         espeak.StandardInput.Write(Text)
         espeak.StandardInput.Close()
         espeak.WaitForExit()

@@ -153,7 +153,7 @@ Module Desktop
 
     ''' <summary>Runs xdotool with these commands: keys and the mouse used as a user uses them.</summary>
     Sub Xdotool(ByVal commands As String)
-        Process.Start(New ProcessStartInfo("xdotool", commands) With {.UseShellExecute = False}).WaitForExit()
+        Diagnostics.Process.Start(New ProcessStartInfo("xdotool", commands) With {.UseShellExecute = False}).WaitForExit()
     End Sub
 
     ''' <summary>Clicks (or double-clicks) a grid row as a user does.</summary>

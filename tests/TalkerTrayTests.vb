@@ -7,7 +7,7 @@ Public Class TalkerTrayTests
         IO.File.Delete(IO.Path.Combine(heard, "said.wav"))
         IO.File.WriteAllText(IO.Path.Combine(heard, "espeak-ng"), "#!/bin/sh" & vbLf & "echo ""$@"" > """ & heard & "/args""" & vbLf &
                              "tee """ & heard & "/text"" | /usr/bin/espeak-ng ""$@"" -w """ & heard & "/said.wav""" & vbLf)
-        Process.Start("chmod", "+x " & heard & "/espeak-ng").WaitForExit()
+        Diagnostics.Process.Start("chmod", "+x " & heard & "/espeak-ng").WaitForExit()
         Dim path = Environment.GetEnvironmentVariable("PATH")
         Environment.SetEnvironmentVariable("PATH", heard & ":" & path)
         Try
