@@ -11,7 +11,7 @@ if [ -z "$DISPLAY" ]; then
         Xvfb :99 -screen 0 1280x1024x24 >/dev/null 2>&1 & sleep 2
     }
     pgrep -x openbox >/dev/null || { openbox >/dev/null 2>&1 & sleep 1; }
-    pgrep -x trayer >/dev/null || { trayer --edge bottom --align right --widthtype request --height 24 >/dev/null 2>&1 & sleep 1; }
+    pgrep -x trayer >/dev/null || { trayer --edge top --align right --widthtype request --height 24 >/dev/null 2>&1 & sleep 1; }
 fi
 
 # The vendor site, which takes the first-start notice (My.Settings.vendor_site).
