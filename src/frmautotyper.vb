@@ -400,14 +400,14 @@ Public Class frmautotyper
 
     Private Sub btnminimize_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnminimize.Click
         Me.WindowState = FormWindowState.Minimized
-            NotifyIcon1.Visible = True
-            NotifyIcon1.Icon = SystemIcons.Application
-            NotifyIcon1.BalloonTipIcon = ToolTipIcon.Info
-            NotifyIcon1.BalloonTipTitle = "Auto Typer and Talker"
-            NotifyIcon1.BalloonTipText = "Auto Typer and Talker"
-            NotifyIcon1.ShowBalloonTip(50000)
-            Me.Hide()
-            Me.ShowInTaskbar = True
+        NotifyIcon1.Visible = True
+        NotifyIcon1.Icon = SystemIcons.Application
+        NotifyIcon1.BalloonTipIcon = ToolTipIcon.Info
+        NotifyIcon1.BalloonTipTitle = "Auto Typer and Talker"
+        NotifyIcon1.BalloonTipText = "Auto Typer and Talker"
+        NotifyIcon1.ShowBalloonTip(50000)
+        Me.Hide()
+        Me.ShowInTaskbar = True
     End Sub
     Sub check_reg()
         Dim count As Integer
