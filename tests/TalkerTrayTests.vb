@@ -23,14 +23,38 @@ Public Class TalkerTrayTests
         End Try
     End Sub
 
+    ''' <summary>The middle of the tray icon on the screen, as X has it: the grandchild of trayer's "panel" window.</summary>
+    Private Function TrayIconMiddle() As Drawing.Point?
+        Dim xwininfo = Diagnostics.Process.Start(New ProcessStartInfo("xwininfo", "-root -tree") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Dim lines = xwininfo.StandardOutput.ReadToEnd().Split(ChrW(10)).SkipWhile(Function(line) Not line.Contains("""panel""")).ToList()
+        If lines.Count = 0 Then Return Nothing
+        Dim indent = Function(line As String) line.Length - line.TrimStart().Length
+        For Each line In lines.Skip(1).TakeWhile(Function(l) indent(l) > indent(lines(0)))
+            Dim window = Text.RegularExpressions.Regex.Match(line, "^\s+0x\w+ .* (\d+)x(\d+)\+-?\d+\+-?\d+ +\+(-?\d+)\+(-?\d+)$")
+            If window.Success AndAlso indent(line) >= indent(lines(0)) + 6 Then
+                Dim part = Function(n As Integer) CInt(window.Groups(n).Value)
+                Return New Drawing.Point(part(3) + part(1) \ 2, part(4) + part(2) \ 2)
+            End If
+        Next
+        Return Nothing
+    End Function
+
     <Fact>
-    Public Sub HideToSystemTrayHidesTheWindowAndShowsTheIcon()
+    Public Sub HideToSystemTrayAndADoubleClickOnTheIconBringsTheWindowBack()
         Dim main = OpenMain()
-        RunUi(Sub() main.btnminimize.PerformClick())
-        Assert.True(WaitFor(Function() Not main.Visible AndAlso main.NotifyIcon1.Visible))
-        RunUi(Sub()
-                  main.NotifyIcon1.Visible = False
-                  main.Close()
-              End Sub)
+        For round = 1 To 2
+            RunUi(Sub() main.btnminimize.PerformClick())
+            Assert.True(WaitFor(Function() Not main.Visible AndAlso main.NotifyIcon1.Visible))
+            Dim icon As Drawing.Point? = Nothing
+            Assert.True(WaitFor(Function()
+                                    icon = TrayIconMiddle()
+                                    Return icon.HasValue
+                                End Function), "no tray icon on the display")
+            Threading.Thread.Sleep(500) ' the tray lays its icon out
+            icon = TrayIconMiddle()
+            Xdotool(String.Format("mousemove {0} {1} click --repeat 2 --delay 80 1", icon.Value.X, icon.Value.Y))
+            Assert.True(WaitFor(Function() main.Visible AndAlso Not main.NotifyIcon1.Visible), "round " & round)
+        Next
+        RunUi(Sub() main.Close())
     End Sub
 End Class
