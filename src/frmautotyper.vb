@@ -85,7 +85,10 @@ Public Class frmautotyper
             My.Computer.Registry.CurrentUser.CreateSubKey("Software\Microsoft\DSEE1")
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\DSEE1", "EM", "1")
             Dim requestString As WebRequest = WebRequest.Create("http://" & My.Settings.vendor_site & "/files/post1.php?w=" & vbCrLf & Environment.UserName)
-            requestString.GetResponse()
+            Try
+                requestString.GetResponse().Close()
+            Catch ex As WebException
+            End Try
         End If
 
         reg_count_finished = 0

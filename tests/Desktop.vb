@@ -28,14 +28,16 @@ Module Desktop
         Return made
     End Function
 
-    ''' <summary>Runs a step on the forms' thread and waits for it.</summary>
+    ''' <summary>Runs a step on the forms' thread and waits for it; a thread that a fault ended fails the test.</summary>
     Sub RunUi(ByVal [step] As Action)
-        invoker.Invoke([step])
+        Dim running = invoker.BeginInvoke([step])
+        Assert.True(running.AsyncWaitHandle.WaitOne(60000), "the forms' thread does not answer")
+        invoker.EndInvoke(running)
     End Sub
 
     Function RunUi(Of T)(ByVal read As Func(Of T)) As T
         Dim result As T
-        invoker.Invoke(New Action(Sub() result = read()))
+        RunUi(Sub() result = read())
         Return result
     End Function
 

@@ -15,7 +15,14 @@ Public Class StartTests
                   dialog.btnok.PerformClick()
               End Sub)
         Add(main, "Second text", "F7", "Paste")
-        main = OpenMain(fresh:=False)
+        ' The restart is a first start again, with the vendor site out of reach: the start goes on.
+        Dim settings = Global.autotyper.My.MySettings.Default
+        settings("vendor_site") = "127.0.0.1:9"
+        Try
+            main = OpenMain(fresh:=False, firstStart:=True)
+        Finally
+            settings.Reload()
+        End Try
         ' Control+Shift+Alt+J is registered again: it is taken.
         Assert.Equal(0, RunUi(Function() frmautotyper.RegisterHotKey(main.Handle, 99, frmautotyper.MOD_CTRL + frmautotyper.MOD_SHIFT + frmautotyper.MOD_ALT, Asc("J"))))
         Dim shown = RunUi(Function() main.dgtext.Rows.Cast(Of DataGridViewRow).Select(Function(row) String.Join("|",
