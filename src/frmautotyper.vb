@@ -24,7 +24,7 @@ Public Class frmautotyper
     Public dbread As MySqlDataReader
     Public Declare Function RegisterHotKey Lib "user32" (ByVal hwnd As IntPtr, ByVal id As Integer, ByVal fsModifiers As Integer, ByVal vk As Integer) As Integer
     Public Declare Function UnregisterHotKey Lib "user32" (ByVal hwnd As IntPtr, ByVal id As Integer) As Integer
-    Private Declare Function GetTickCount Lib "kernel32" Alias "GetTickCount" () As Long
+    Private Declare Function GetTickCount Lib "kernel32" Alias "GetTickCount" () As UInteger
     Public id_row As Integer
     Public id_row1 As Integer
     Public Declare Function GetAsyncKeyState Lib "user32" Alias "GetAsyncKeyState" (ByVal vkey As Integer) As Integer
