@@ -58,7 +58,8 @@ Public Class frmfilltext
 
     Private Sub btnok_Click(sender As Object, e As EventArgs) Handles btnok.Click
         ' From here on a failing statement is skipped and the next one runs, so a failed query,
-        ' conversion or registration neither stops the handler nor shows an error.
+        ' conversion or registration neither stops the handler nor shows an error; only a save
+        ' that failed is shown, and then the dialog stays open.
         On Error Resume Next
         If fill_text_type = 1 Then
             ' Text, shortcut and delay are required; comments may be empty. The delay box keeps
@@ -108,9 +109,14 @@ Public Class frmfilltext
 
 
                 dataSet.Tables("autotyper").Rows.Add(SelectNewRow)
-                ' Only the added row is pending, so Update sends one INSERT.
-                dataAdapter.Update(dataSet, "autotyper")
+                ' Only the added row is pending, so Update sends one INSERT; a value the row did
+                ' not take (a delay that is no number) leaves it unsent.
+                If Err.Number = 0 Then dataAdapter.Update(dataSet, "autotyper")
                 cnnX.Close()
+                If Err.Number <> 0 Then
+                    MsgBox(Err.Description, MsgBoxStyle.Critical, "Not Saved")
+                    Exit Sub
+                End If
 
                 'GETTING THE NEW ID FOR THE INSERTED TEXT TO BE USED IN RETRIEVING THE TEXT
                 Dim textid As Integer
@@ -285,8 +291,12 @@ Public Class frmfilltext
                 ds.Tables("autotyper").Rows(0).Item("rtypeproper") = rtypeproper.Checked
                 ds.Tables("autotyper").Rows(0).Item("rtypelower") = rtypelower.Checked
 
-                DA.Update(ds, "autotyper")
+                If Err.Number = 0 Then DA.Update(ds, "autotyper")
                 cnnX.Close()
+                If Err.Number <> 0 Then
+                    MsgBox(Err.Description, MsgBoxStyle.Critical, "Not Saved")
+                    Exit Sub
+                End If
                 ' txtrownum holds the grid index of the edited row; its cells are overwritten in
                 ' place, and the ID cell must be set before the hotkey steps below read it.
                 frmautotyper.dgtext.Rows(CInt(txtrownum.Text)).Cells("ID").Value = txtid.Text

@@ -28,7 +28,14 @@ Public Class SnippetTests
         StartUi(Sub() again.btnok.PerformClick())
         Assert.Equal("Hotkey is used before, use a new one", Message())
         RunUi(Sub() again.Close())
+        ' A delay that is no number is not saved, and OK says so.
+        Dim notNumber = FillNew(main, "other", "K", delay:="abc")
+        StartUi(Sub() notNumber.btnok.PerformClick())
+        Assert.Contains("timer_int", Message())
+        Assert.True(RunUi(Function() notNumber.Visible))
+        RunUi(Sub() notNumber.Close())
         Assert.Equal(1, SavedRows().Count)
+        Assert.Equal(1, RunUi(Function() main.dgtext.Rows.Count))
         RunUi(Sub() main.Close())
     End Sub
 
@@ -56,6 +63,15 @@ Public Class SnippetTests
                   dialog.btnok.PerformClick()
               End Sub)
         Assert.True(WaitFor(Function() Not dialog.Visible))
+        ClickRow(main, 1, clicks:=2)
+        dialog = Shown(Of frmfilltext)()
+        RunUi(Sub()
+                  dialog.txttext.Text = "not saved"
+                  dialog.txttimeinterval.Text = "abc"
+              End Sub)
+        StartUi(Sub() dialog.btnok.PerformClick())
+        Assert.Contains("timer_int", Message())
+        RunUi(Sub() dialog.Close())
 
         Assert.Equal({"one edited|True", "two edited|False"}, SavedRows().Cast(Of DataRow).Select(Function(row) row("text_to_type") & "|" & row("hot_shift")))
         Assert.Equal({"one edited|True", "two edited|False"}, RunUi(Function() main.dgtext.Rows.Cast(Of DataGridViewRow).Select(Function(row) row.Cells("text1").Value & "|" & row.Cells("hot_shift").Value).ToList()))
