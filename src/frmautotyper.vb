@@ -332,8 +332,7 @@ Public Class frmautotyper
 
             If dgtext.Rows.Count > 0 Then
                 If id_row1 = 0 Then
-                    dgtext.Rows(id_row1 + 1).Cells(0).Selected = True
-                    id_row1 = id_row1 + 1
+                    dgtext.Rows(id_row1).Cells(0).Selected = True
                     Id_row = dgtext.Rows(id_row1).Cells("ID").Value
                 Else
                     dgtext.Rows(id_row1 - 1).Cells(0).Selected = True
