@@ -25,7 +25,7 @@ Public Class frmautotyper
     Public Declare Function RegisterHotKey Lib "user32" (ByVal hwnd As IntPtr, ByVal id As Integer, ByVal fsModifiers As Integer, ByVal vk As Integer) As Integer
     Public Declare Function UnregisterHotKey Lib "user32" (ByVal hwnd As IntPtr, ByVal id As Integer) As Integer
     Private Declare Function GetTickCount Lib "kernel32" Alias "GetTickCount" () As UInteger
-    Public id_row As Integer
+    Public id_row As Integer = -1
     Public id_row1 As Integer
     Public Declare Function GetAsyncKeyState Lib "user32" Alias "GetAsyncKeyState" (ByVal vkey As Integer) As Integer
     Public Overloads Shared Sub unregisterHotkeys(ByRef sourceForm As System.Windows.Forms.Form)
@@ -339,6 +339,8 @@ Public Class frmautotyper
                     id_row1 = id_row1 - 1
                     Id_row = dgtext.Rows(id_row1).Cells("ID").Value
                 End If
+            Else
+                Id_row = -1
             End If
             Dim k As Integer
             For k = 0 To dgtext.Rows.Count - 1

@@ -84,6 +84,9 @@ Public Class SnippetTests
         Add(main, "one", "J")
         Add(main, "two", "K")
         Add(main, "three", "L")
+        ' Delete before a row is clicked: the grid and the database stay alike.
+        RunUi(Sub() main.btndelete.PerformClick())
+        Assert.Equal(SavedRows().Count, RunUi(Function() main.dgtext.Rows.Count))
         ClickRow(main, 1)
         RunUi(Sub() main.btndelete.PerformClick())
         Assert.Equal({"one", "three"}, SavedRows().Cast(Of DataRow).Select(Function(row) CStr(row("text_to_type"))))
