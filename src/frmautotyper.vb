@@ -25,8 +25,8 @@ Public Class frmautotyper
     Public Declare Function RegisterHotKey Lib "user32" (ByVal hwnd As IntPtr, ByVal id As Integer, ByVal fsModifiers As Integer, ByVal vk As Integer) As Integer
     Public Declare Function UnregisterHotKey Lib "user32" (ByVal hwnd As IntPtr, ByVal id As Integer) As Integer
     Private Declare Function GetTickCount Lib "kernel32" Alias "GetTickCount" () As UInteger
-    Public id_row As Integer = -1
-    Public id_row1 As Integer
+    Public selected_id As Integer = -1
+    Public selected_row As Integer
     Public Declare Function GetAsyncKeyState Lib "user32" Alias "GetAsyncKeyState" (ByVal vkey As Integer) As Integer
     Public Overloads Shared Sub unregisterHotkeys(ByRef sourceForm As System.Windows.Forms.Form)
         UnregisterHotKey(sourceForm.Handle, 1)
@@ -283,8 +283,8 @@ Public Class frmautotyper
 
     Private Sub dgtext_CellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles dgtext.CellClick
         On Error Resume Next
-        Id_row = dgtext.Rows(e.RowIndex).Cells("ID").Value
-        id_row1 = e.RowIndex
+        selected_id = dgtext.Rows(e.RowIndex).Cells("ID").Value
+        selected_row = e.RowIndex
     End Sub
     Sub Navigate(ByVal NavTo As String)
 
@@ -316,31 +316,31 @@ Public Class frmautotyper
 
     Private Sub btndelete_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btndelete.Click
         On Error Resume Next
-        If Not Id_row = -1 Then
+        If Not selected_id = -1 Then
             opencnnx()
             cnnX.Open()
             Dim cmd As New OleDbCommand
             cmd.Connection = cnnX
             cmd.CommandText = "DELETE from autotyper WHERE ID=?"
-            cmd.Parameters.AddWithValue("@ID", Id_row)
+            cmd.Parameters.AddWithValue("@ID", selected_id)
             cmd.ExecuteNonQuery()
-            UnregisterHotKey(Me.Handle, Id_row)
-            dgtext.Rows.Remove(dgtext.Rows(id_row1))
+            UnregisterHotKey(Me.Handle, selected_id)
+            dgtext.Rows.Remove(dgtext.Rows(selected_row))
             dgtext.Refresh()
             cnnX.Close()
           
 
             If dgtext.Rows.Count > 0 Then
-                If id_row1 = 0 Then
-                    dgtext.Rows(id_row1).Cells(0).Selected = True
-                    Id_row = dgtext.Rows(id_row1).Cells("ID").Value
+                If selected_row = 0 Then
+                    dgtext.Rows(selected_row).Cells(0).Selected = True
+                    selected_id = dgtext.Rows(selected_row).Cells("ID").Value
                 Else
-                    dgtext.Rows(id_row1 - 1).Cells(0).Selected = True
-                    id_row1 = id_row1 - 1
-                    Id_row = dgtext.Rows(id_row1).Cells("ID").Value
+                    dgtext.Rows(selected_row - 1).Cells(0).Selected = True
+                    selected_row = selected_row - 1
+                    selected_id = dgtext.Rows(selected_row).Cells("ID").Value
                 End If
             Else
-                Id_row = -1
+                selected_id = -1
             End If
             Dim k As Integer
             For k = 0 To dgtext.Rows.Count - 1
@@ -574,21 +574,21 @@ next_trial:
         On Error Resume Next
         If dgtext.Rows.Count > 0 Then
             fill_text_type = 2
-            frmfilltext.txtrownum.Text = id_row1
-            frmfilltext.chkcontrol.Checked = dgtext.Rows(id_row1).Cells("hot_control").Value
-            frmfilltext.chkshift.Checked = dgtext.Rows(id_row1).Cells("hot_shift").Value
-            frmfilltext.chkalt.Checked = dgtext.Rows(id_row1).Cells("hot_alt").Value
-            frmfilltext.txtshortcut.Text = dgtext.Rows(id_row1).Cells("shortcut").Value
-            frmfilltext.txttimeinterval.Text = dgtext.Rows(id_row1).Cells("time_int").Value
-            frmfilltext.txtcomments.Text = dgtext.Rows(id_row1).Cells("comments").Value
-            frmfilltext.txttext.Text = dgtext.Rows(id_row1).Cells("text1").Value
-            frmfilltext.txtid.Text = dgtext.Rows(id_row1).Cells("ID").Value
-            frmfilltext.ctypetalk.Text = dgtext.Rows(id_row1).Cells("typer_talker").Value
+            frmfilltext.txtrownum.Text = selected_row
+            frmfilltext.chkcontrol.Checked = dgtext.Rows(selected_row).Cells("hot_control").Value
+            frmfilltext.chkshift.Checked = dgtext.Rows(selected_row).Cells("hot_shift").Value
+            frmfilltext.chkalt.Checked = dgtext.Rows(selected_row).Cells("hot_alt").Value
+            frmfilltext.txtshortcut.Text = dgtext.Rows(selected_row).Cells("shortcut").Value
+            frmfilltext.txttimeinterval.Text = dgtext.Rows(selected_row).Cells("time_int").Value
+            frmfilltext.txtcomments.Text = dgtext.Rows(selected_row).Cells("comments").Value
+            frmfilltext.txttext.Text = dgtext.Rows(selected_row).Cells("text1").Value
+            frmfilltext.txtid.Text = dgtext.Rows(selected_row).Cells("ID").Value
+            frmfilltext.ctypetalk.Text = dgtext.Rows(selected_row).Cells("typer_talker").Value
 
-            frmfilltext.rtypeasitis.Checked = dgtext.Rows(id_row1).Cells("rtypeasitis").Value
-            frmfilltext.rcapital.Checked = dgtext.Rows(id_row1).Cells("rcapital").Value
-            frmfilltext.rtypeproper.Checked = dgtext.Rows(id_row1).Cells("rtypeproper").Value
-            frmfilltext.rtypelower.Checked = dgtext.Rows(id_row1).Cells("rtypelower").Value
+            frmfilltext.rtypeasitis.Checked = dgtext.Rows(selected_row).Cells("rtypeasitis").Value
+            frmfilltext.rcapital.Checked = dgtext.Rows(selected_row).Cells("rcapital").Value
+            frmfilltext.rtypeproper.Checked = dgtext.Rows(selected_row).Cells("rtypeproper").Value
+            frmfilltext.rtypelower.Checked = dgtext.Rows(selected_row).Cells("rtypelower").Value
 
             frmfilltext.ShowDialog()
             frmfilltext.BringToFront()
