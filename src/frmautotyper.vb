@@ -14,7 +14,7 @@ Public Class frmautotyper
         Winkey = &H8
     End Enum
     Dim i, j, k, m As Integer
-    Dim id_unique, id_unique1 As Integer
+    Dim hotkey_id, hotkey_row As Integer
     Dim str As String
     Public reg_count_finished As Integer
     Public reg_completed As Integer
@@ -42,7 +42,7 @@ Public Class frmautotyper
             Timer2.Stop()
         Else
             Timer2.Stop()
-            id_unique = hotkeyID
+            hotkey_id = hotkeyID
             i = 0
 
             Sleep(1)
@@ -195,40 +195,34 @@ Public Class frmautotyper
         If buf_enable = True Then
 
 
-            If id_unique = -1 Then
+            If hotkey_id = -1 Then
                 Timer2.Stop()
             Else
-                Dim ii As Integer
-                Dim ns As Integer
-                Dim fnd1 As Boolean
-                fnd1 = False
                 For Each row As DataGridViewRow In dgtext.Rows
 
-                    If row.Cells("ID").Value = id_unique Then
-                        ii = row.Index
-                        ns = ii.ToString
-                        id_unique1 = ns
+                    If row.Cells("ID").Value = hotkey_id Then
+                        hotkey_row = row.Index
                         Exit For
                     End If
                 Next
                 str = ""
-                str = dgtext.Rows(id_unique1).Cells("text1").Value
-                If dgtext.Rows(id_unique1).Cells("rcapital").Value = True Then
+                str = dgtext.Rows(hotkey_row).Cells("text1").Value
+                If dgtext.Rows(hotkey_row).Cells("rcapital").Value = True Then
                     str = ""
-                    str = StrConv(dgtext.Rows(id_unique1).Cells("text1").Value, VbStrConv.Uppercase)
+                    str = StrConv(dgtext.Rows(hotkey_row).Cells("text1").Value, VbStrConv.Uppercase)
                 End If
-                If dgtext.Rows(id_unique1).Cells("rtypeproper").Value = True Then
+                If dgtext.Rows(hotkey_row).Cells("rtypeproper").Value = True Then
                     str = ""
-                    str = StrConv(dgtext.Rows(id_unique1).Cells("text1").Value, VbStrConv.ProperCase)
+                    str = StrConv(dgtext.Rows(hotkey_row).Cells("text1").Value, VbStrConv.ProperCase)
                 End If
-                If dgtext.Rows(id_unique1).Cells("rtypelower").Value = True Then
+                If dgtext.Rows(hotkey_row).Cells("rtypelower").Value = True Then
                     str = ""
-                    str = StrConv(dgtext.Rows(id_unique1).Cells("text1").Value, VbStrConv.Lowercase)
+                    str = StrConv(dgtext.Rows(hotkey_row).Cells("text1").Value, VbStrConv.Lowercase)
                 End If
 
-                If dgtext.Rows(id_unique1).Cells("typer_talker").Value = "Typer" Then
-                    Timer2.Interval = dgtext.Rows(id_unique1).Cells("time_int").Value
-                    j = Len(dgtext.Rows(id_unique1).Cells("text1").Value)
+                If dgtext.Rows(hotkey_row).Cells("typer_talker").Value = "Typer" Then
+                    Timer2.Interval = dgtext.Rows(hotkey_row).Cells("time_int").Value
+                    j = Len(dgtext.Rows(hotkey_row).Cells("text1").Value)
                     If i < j Then
 
                         If i > 0 Then
@@ -262,16 +256,16 @@ Public Class frmautotyper
                         Exit Sub
                     End If
                 Else
-                    If dgtext.Rows(id_unique1).Cells("typer_talker").Value = "Paste" Then
+                    If dgtext.Rows(hotkey_row).Cells("typer_talker").Value = "Paste" Then
                         SendKeys.Send(str)
                         Timer2.Stop()
                     Else
                         Dim x = CreateObject("SAPI.spvoice")
 
 
-                        If dgtext.Rows(id_unique1).Cells("typer_talker").Value = "Talker" Then
-                            x.Rate = dgtext.Rows(id_unique1).Cells("time_int").Value
-                            x.speak(dgtext.Rows(id_unique1).Cells("text1").Value)
+                        If dgtext.Rows(hotkey_row).Cells("typer_talker").Value = "Talker" Then
+                            x.Rate = dgtext.Rows(hotkey_row).Cells("time_int").Value
+                            x.speak(dgtext.Rows(hotkey_row).Cells("text1").Value)
                             Timer2.Stop()
 
                         End If
