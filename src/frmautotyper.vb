@@ -37,7 +37,7 @@ Public Class frmautotyper
     Public Const MOD_SHIFT As Integer = &H4
     Public Const MOD_CTRL As Integer = &H2
     Public Const MOD_WIN As Integer = &H8
-    Public Sub handleHotKeyEvent(ByVal hotkeyID As IntPtr)
+    Public Sub handleHotKeyEvent(ByVal hotkeyID As Integer)
         If fill_text_opened = True Then
             Timer2.Stop()
         Else
