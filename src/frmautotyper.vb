@@ -260,12 +260,12 @@ Public Class frmautotyper
                         SendKeys.Send(str)
                         Timer2.Stop()
                     Else
-                        Dim x = CreateObject("SAPI.spvoice")
+                        Dim voice = CreateObject("SAPI.spvoice")
 
 
                         If dgtext.Rows(hotkey_row).Cells("typer_talker").Value = "Talker" Then
-                            x.Rate = dgtext.Rows(hotkey_row).Cells("time_int").Value
-                            x.speak(dgtext.Rows(hotkey_row).Cells("text1").Value)
+                            voice.Rate = dgtext.Rows(hotkey_row).Cells("time_int").Value
+                            voice.speak(dgtext.Rows(hotkey_row).Cells("text1").Value)
                             Timer2.Stop()
 
                         End If
