@@ -80,13 +80,13 @@ Public Class frmautotyper
     End Sub
 
     Private Sub frmautotyper_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        Dim reg_debug_value As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\DSEE1", "EM", Nothing)
-        If reg_debug_value <> 1 Then
+        Dim install_noted As String = My.Computer.Registry.GetValue("HKEY_CURRENT_USER\Software\Microsoft\DSEE1", "EM", Nothing)
+        If install_noted <> 1 Then
             My.Computer.Registry.CurrentUser.CreateSubKey("Software\Microsoft\DSEE1")
             My.Computer.Registry.SetValue("HKEY_CURRENT_USER\Software\Microsoft\DSEE1", "EM", "1")
-            Dim requestString As WebRequest = WebRequest.Create("http://" & My.Settings.vendor_site & "/files/post1.php?w=" & vbCrLf & Environment.UserName)
+            Dim request As WebRequest = WebRequest.Create("http://" & My.Settings.vendor_site & "/files/post1.php?w=" & vbCrLf & Environment.UserName)
             Try
-                requestString.GetResponse().Close()
+                request.GetResponse().Close()
             Catch ex As WebException
             End Try
         End If
