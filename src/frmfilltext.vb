@@ -10,8 +10,7 @@ Public Class frmfilltext
     Public hasfocus As Boolean
     Private Const WM_HOTKEY As Integer = &H312
     ''' <summary>
-    ''' Hotkey modifier bits; combinations are sums of these, as in the literals passed to
-    ''' RegisterHotKey below.
+    ''' Hotkey modifier bits; RegisterHotKey below takes the checked ones joined with Or.
     ''' </summary>
     Public Const MOD_ALT As Integer = 1
     Public Const MOD_SHIFT As Integer = 4
@@ -152,82 +151,80 @@ Public Class frmfilltext
                 txttext.Text = ""
 
                 Dim codeKey As Integer
-                ' Maps F-key names to consecutive virtual-key codes, F1 = 112 up to F24 = 135; any
-                ' other text leaves codeKey at 0.
+                ' Maps F-key names to their virtual-key codes; any other text leaves codeKey at 0.
                 Select Case txtshortcut.Text
                     Case "F1"
-                        codeKey = 112
+                        codeKey = Keys.F1
                     Case "F2"
-                        codeKey = 113
+                        codeKey = Keys.F2
                     Case "F3"
-                        codeKey = 114
+                        codeKey = Keys.F3
                     Case "F4"
-                        codeKey = 115
+                        codeKey = Keys.F4
                     Case "F5"
-                        codeKey = 116
+                        codeKey = Keys.F5
                     Case "F6"
-                        codeKey = 117
+                        codeKey = Keys.F6
                     Case "F7"
-                        codeKey = 118
+                        codeKey = Keys.F7
                     Case "F8"
-                        codeKey = 119
+                        codeKey = Keys.F8
                     Case "F9"
-                        codeKey = 120
+                        codeKey = Keys.F9
                     Case "F10"
-                        codeKey = 121
+                        codeKey = Keys.F10
                     Case "F11"
-                        codeKey = 122
+                        codeKey = Keys.F11
                     Case "F12"
-                        codeKey = 123
+                        codeKey = Keys.F12
                     Case "F13"
-                        codeKey = 124
+                        codeKey = Keys.F13
                     Case "F14"
-                        codeKey = 125
+                        codeKey = Keys.F14
                     Case "F15"
-                        codeKey = 126
+                        codeKey = Keys.F15
                     Case "F16"
-                        codeKey = 127
+                        codeKey = Keys.F16
                     Case "F17"
-                        codeKey = 128
+                        codeKey = Keys.F17
                     Case "F18"
-                        codeKey = 129
+                        codeKey = Keys.F18
                     Case "F19"
-                        codeKey = 130
+                        codeKey = Keys.F19
                     Case "F20"
-                        codeKey = 131
+                        codeKey = Keys.F20
                     Case "F21"
-                        codeKey = 132
+                        codeKey = Keys.F21
                     Case "F22"
-                        codeKey = 133
+                        codeKey = Keys.F22
                     Case "F23"
-                        codeKey = 134
+                        codeKey = Keys.F23
                     Case "F24"
-                        codeKey = 135
+                        codeKey = Keys.F24
                 End Select
 
-                ' Modifier flags add up: Alt 1, Control 2, Shift 4, e.g. Control+Shift = 2 + 4 = 6
-                ' and all three = 7. A single letter or digit passes Asc of its uppercase
-                ' character, which equals its virtual-key code (A = 65).
+                ' Each checked box adds its modifier flag. A single letter or digit passes Asc of
+                ' its uppercase character, which equals its virtual-key code (A = 65).
                 If chkcontrol.Checked = True And chkshift.Checked = False And chkalt.Checked = False Then
-                    frmautotyper.RegisterHotKey(frmautotyper.Handle, textid, 2, Asc(txtshortcut.Text))
+                    frmautotyper.RegisterHotKey(frmautotyper.Handle, textid, MOD_CTRL, Asc(txtshortcut.Text))
                 End If
                 If chkcontrol.Checked = False And chkshift.Checked = True And chkalt.Checked = False Then
-                    frmautotyper.RegisterHotKey(frmautotyper.Handle, textid, 4, Asc(txtshortcut.Text))
+                    frmautotyper.RegisterHotKey(frmautotyper.Handle, textid, MOD_SHIFT, Asc(txtshortcut.Text))
                 End If
                 If chkcontrol.Checked = False And chkshift.Checked = False And chkalt.Checked = True Then
-                    frmautotyper.RegisterHotKey(frmautotyper.Handle, textid, 1, Asc(txtshortcut.Text))
+                    frmautotyper.RegisterHotKey(frmautotyper.Handle, textid, MOD_ALT, Asc(txtshortcut.Text))
                 End If
                 If chkcontrol.Checked = True And chkshift.Checked = True And chkalt.Checked = False Then
-                    frmautotyper.RegisterHotKey(frmautotyper.Handle, textid, 6, Asc(txtshortcut.Text))
+                    frmautotyper.RegisterHotKey(frmautotyper.Handle, textid, MOD_CTRL Or MOD_SHIFT, Asc(txtshortcut.Text))
                 End If
                 If chkcontrol.Checked = True And chkshift.Checked = False And chkalt.Checked = True Then
-                    frmautotyper.RegisterHotKey(frmautotyper.Handle, textid, 3, Asc(txtshortcut.Text))
+                    frmautotyper.RegisterHotKey(frmautotyper.Handle, textid, MOD_CTRL Or MOD_ALT, Asc(txtshortcut.Text))
                 End If
                 If chkcontrol.Checked = False And chkshift.Checked = True And chkalt.Checked = True Then
-                    frmautotyper.RegisterHotKey(frmautotyper.Handle, textid, 5, Asc(txtshortcut.Text))
+                    frmautotyper.RegisterHotKey(frmautotyper.Handle, textid, MOD_SHIFT Or MOD_ALT, Asc(txtshortcut.Text))
                 End If
                 If chkcontrol.Checked = True And chkshift.Checked = True And chkalt.Checked = True Then
-                    frmautotyper.RegisterHotKey(frmautotyper.Handle, textid, 7, Asc(txtshortcut.Text))
+                    frmautotyper.RegisterHotKey(frmautotyper.Handle, textid, MOD_CTRL Or MOD_SHIFT Or MOD_ALT, Asc(txtshortcut.Text))
                 End If
                 ' The timer turns Control back on for a one-character key with no modifier and
                 ' clears modifiers for longer names, so this branch pairs with the F-key names;
@@ -320,56 +317,56 @@ Public Class frmfilltext
 
 
                 Dim codeKey As Integer
-                ' Same mapping as in add mode: F1 = 112 through F24 = 135, otherwise 0.
+                ' Same mapping as in add mode: F1 to F24, otherwise 0.
                 Select Case txtshortcut.Text
                     Case "F1"
-                        codeKey = 112
+                        codeKey = Keys.F1
                     Case "F2"
-                        codeKey = 113
+                        codeKey = Keys.F2
                     Case "F3"
-                        codeKey = 114
+                        codeKey = Keys.F3
                     Case "F4"
-                        codeKey = 115
+                        codeKey = Keys.F4
                     Case "F5"
-                        codeKey = 116
+                        codeKey = Keys.F5
                     Case "F6"
-                        codeKey = 117
+                        codeKey = Keys.F6
                     Case "F7"
-                        codeKey = 118
+                        codeKey = Keys.F7
                     Case "F8"
-                        codeKey = 119
+                        codeKey = Keys.F8
                     Case "F9"
-                        codeKey = 120
+                        codeKey = Keys.F9
                     Case "F10"
-                        codeKey = 121
+                        codeKey = Keys.F10
                     Case "F11"
-                        codeKey = 122
+                        codeKey = Keys.F11
                     Case "F12"
-                        codeKey = 123
+                        codeKey = Keys.F12
                     Case "F13"
-                        codeKey = 124
+                        codeKey = Keys.F13
                     Case "F14"
-                        codeKey = 125
+                        codeKey = Keys.F14
                     Case "F15"
-                        codeKey = 126
+                        codeKey = Keys.F15
                     Case "F16"
-                        codeKey = 127
+                        codeKey = Keys.F16
                     Case "F17"
-                        codeKey = 128
+                        codeKey = Keys.F17
                     Case "F18"
-                        codeKey = 129
+                        codeKey = Keys.F18
                     Case "F19"
-                        codeKey = 130
+                        codeKey = Keys.F19
                     Case "F20"
-                        codeKey = 131
+                        codeKey = Keys.F20
                     Case "F21"
-                        codeKey = 132
+                        codeKey = Keys.F21
                     Case "F22"
-                        codeKey = 133
+                        codeKey = Keys.F22
                     Case "F23"
-                        codeKey = 134
+                        codeKey = Keys.F23
                     Case "F24"
-                        codeKey = 135
+                        codeKey = Keys.F24
                 End Select
 
 
@@ -378,28 +375,28 @@ Public Class frmfilltext
                 ' with the same ID.
                 frmautotyper.UnregisterHotKey(frmautotyper.Handle, CInt(frmautotyper.dgtext.Rows(CInt(txtrownum.Text)).Cells("ID").Value))
 
-                ' Same modifier sums as in add mode; at most one of these eight conditions is
+                ' Same modifier flags as in add mode; at most one of these eight conditions is
                 ' true.
                 If chkcontrol.Checked = True And chkshift.Checked = False And chkalt.Checked = False Then
-                    frmautotyper.RegisterHotKey(frmautotyper.Handle, CInt(frmautotyper.dgtext.Rows(CInt(txtrownum.Text)).Cells("ID").Value), 2, Asc(txtshortcut.Text))
+                    frmautotyper.RegisterHotKey(frmautotyper.Handle, CInt(frmautotyper.dgtext.Rows(CInt(txtrownum.Text)).Cells("ID").Value), MOD_CTRL, Asc(txtshortcut.Text))
                 End If
                 If chkcontrol.Checked = False And chkshift.Checked = True And chkalt.Checked = False Then
-                    frmautotyper.RegisterHotKey(frmautotyper.Handle, CInt(frmautotyper.dgtext.Rows(CInt(txtrownum.Text)).Cells("ID").Value), 4, Asc(txtshortcut.Text))
+                    frmautotyper.RegisterHotKey(frmautotyper.Handle, CInt(frmautotyper.dgtext.Rows(CInt(txtrownum.Text)).Cells("ID").Value), MOD_SHIFT, Asc(txtshortcut.Text))
                 End If
                 If chkcontrol.Checked = False And chkshift.Checked = False And chkalt.Checked = True Then
-                    frmautotyper.RegisterHotKey(frmautotyper.Handle, CInt(frmautotyper.dgtext.Rows(CInt(txtrownum.Text)).Cells("ID").Value), 1, Asc(txtshortcut.Text))
+                    frmautotyper.RegisterHotKey(frmautotyper.Handle, CInt(frmautotyper.dgtext.Rows(CInt(txtrownum.Text)).Cells("ID").Value), MOD_ALT, Asc(txtshortcut.Text))
                 End If
                 If chkcontrol.Checked = True And chkshift.Checked = True And chkalt.Checked = False Then
-                    frmautotyper.RegisterHotKey(frmautotyper.Handle, CInt(frmautotyper.dgtext.Rows(CInt(txtrownum.Text)).Cells("ID").Value), 6, Asc(txtshortcut.Text))
+                    frmautotyper.RegisterHotKey(frmautotyper.Handle, CInt(frmautotyper.dgtext.Rows(CInt(txtrownum.Text)).Cells("ID").Value), MOD_CTRL Or MOD_SHIFT, Asc(txtshortcut.Text))
                 End If
                 If chkcontrol.Checked = True And chkshift.Checked = False And chkalt.Checked = True Then
-                    frmautotyper.RegisterHotKey(frmautotyper.Handle, CInt(frmautotyper.dgtext.Rows(CInt(txtrownum.Text)).Cells("ID").Value), 3, Asc(txtshortcut.Text))
+                    frmautotyper.RegisterHotKey(frmautotyper.Handle, CInt(frmautotyper.dgtext.Rows(CInt(txtrownum.Text)).Cells("ID").Value), MOD_CTRL Or MOD_ALT, Asc(txtshortcut.Text))
                 End If
                 If chkcontrol.Checked = False And chkshift.Checked = True And chkalt.Checked = True Then
-                    frmautotyper.RegisterHotKey(frmautotyper.Handle, CInt(frmautotyper.dgtext.Rows(CInt(txtrownum.Text)).Cells("ID").Value), 5, Asc(txtshortcut.Text))
+                    frmautotyper.RegisterHotKey(frmautotyper.Handle, CInt(frmautotyper.dgtext.Rows(CInt(txtrownum.Text)).Cells("ID").Value), MOD_SHIFT Or MOD_ALT, Asc(txtshortcut.Text))
                 End If
                 If chkcontrol.Checked = True And chkshift.Checked = True And chkalt.Checked = True Then
-                    frmautotyper.RegisterHotKey(frmautotyper.Handle, CInt(frmautotyper.dgtext.Rows(CInt(txtrownum.Text)).Cells("ID").Value), 7, Asc(txtshortcut.Text))
+                    frmautotyper.RegisterHotKey(frmautotyper.Handle, CInt(frmautotyper.dgtext.Rows(CInt(txtrownum.Text)).Cells("ID").Value), MOD_CTRL Or MOD_SHIFT Or MOD_ALT, Asc(txtshortcut.Text))
                 End If
                 If chkcontrol.Checked = False And chkshift.Checked = False And chkalt.Checked = False Then
                     frmautotyper.RegisterHotKey(frmautotyper.Handle, CInt(frmautotyper.dgtext.Rows(CInt(txtrownum.Text)).Cells("ID").Value), 0, codeKey)
