@@ -128,7 +128,7 @@ Public Class frmfilltext
                 dataAdapter3.Fill(dataSet3, "autotyper")
                 ' The new ID is also the hotkey identifier passed to RegisterHotKey below, so the
                 ' stored row, the grid row and the hotkey share one number.
-                textid = dataSet3.Tables("autotyper").Rows(0).Item("ID").ToString
+                textid = dataSet3.Tables("autotyper").Rows(0).Item("ID")
                 cnnX.Close()
                 'ADDING THE NEW TEXT TO MAIN GRID
                 frmautotyper.dgtext.Rows.Insert(frmautotyper.dgtext.Rows.Count, 1)
@@ -263,8 +263,6 @@ Public Class frmfilltext
 
                 opencnnx()
                 Dim DA As OleDbDataAdapter
-                Dim myconnection As OleDbConnection
-                myconnection = New System.Data.OleDb.OleDbConnection
                 Dim ds As New DataSet
                 Dim SQLstring As String
                 cnnX.Open()
@@ -421,9 +419,6 @@ Public Class frmfilltext
     ''' key into it; the modifier rules at the end run on every tick, focused or not.
     ''' </summary>
     Private Sub Timer1_Tick(sender As Object, e As EventArgs) Handles Timer1.Tick
-        Static temp As String
-
-        temp = ""
         If hasfocus = True Then
             ' F-keys are checked first and stored by name with all modifiers cleared; the tick
             ' ends at the first one found.
@@ -613,8 +608,7 @@ Public Class frmfilltext
                     If intCount = -32767 Then
                         ' Chr maps the code to a character: letter keys 65 to 90 give A to Z and
                         ' digit keys 48 to 57 give 0 to 9.
-                        temp = Chr(intChar)
-                        txtshortcut.Text = UCase(temp)
+                        txtshortcut.Text = UCase(Chr(intChar))
 
                     End If
                 End If
