@@ -70,14 +70,14 @@ Public Class frmfilltext
                 ' The checkbox states are joined into the SQL as True or False; only the shortcut
                 ' goes through a parameter. OLE DB binds ? placeholders by position, so the
                 ' parameter name does not matter but the order does.
-                Dim dataAdapter5 As New OleDbDataAdapter("select * from autotyper where hot_control=" & chkcontrol.Checked & " AND hot_shift=" & chkshift.Checked & " AND hot_alt=" & chkalt.Checked & " AND short_cut=?", cnnX)
-                dataAdapter5.SelectCommand.Parameters.AddWithValue("short_cut", txtshortcut.Text)
-                Dim dataSet5 As New DataSet()
-                Dim commandBuilder5 As New OleDbCommandBuilder(dataAdapter5)
-                dataAdapter5.Fill(dataSet5, "autotyper")
+                Dim hotkeyAdapter As New OleDbDataAdapter("select * from autotyper where hot_control=" & chkcontrol.Checked & " AND hot_shift=" & chkshift.Checked & " AND hot_alt=" & chkalt.Checked & " AND short_cut=?", cnnX)
+                hotkeyAdapter.SelectCommand.Parameters.AddWithValue("short_cut", txtshortcut.Text)
+                Dim hotkeyDataSet As New DataSet()
+                Dim hotkeyCommandBuilder As New OleDbCommandBuilder(hotkeyAdapter)
+                hotkeyAdapter.Fill(hotkeyDataSet, "autotyper")
                 ' Any row here has the same three modifier flags and the same key, so saving would
                 ' give two snippets one hotkey.
-                If (dataSet5.Tables(0).Rows.Count > 0) Then
+                If (hotkeyDataSet.Tables(0).Rows.Count > 0) Then
                     MsgBox("Hotkey is used before, use a new one", MsgBoxStyle.Critical, "Duplicated Hotkey")
                     cnnX.Close()
                     Exit Sub
@@ -92,22 +92,22 @@ Public Class frmfilltext
                 Dim dataSet As New DataSet()
                 Dim commandBuilder As New OleDbCommandBuilder(dataAdapter)
                 dataAdapter.Fill(dataSet, "autotyper")
-                Dim SelectNewRow = dataSet.Tables("autotyper").NewRow
-                SelectNewRow("comments") = txtcomments.Text
-                SelectNewRow("text_to_type") = txttext.Text
-                SelectNewRow("timer_int") = txttimeinterval.Text
-                SelectNewRow("hot_control") = chkcontrol.Checked
-                SelectNewRow("hot_shift") = chkshift.Checked
-                SelectNewRow("hot_alt") = chkalt.Checked
-                SelectNewRow("short_cut") = txtshortcut.Text
-                SelectNewRow("typer_talker") = ctypetalk.Text
-                SelectNewRow("rtypeasitis") = rtypeasitis.Checked
-                SelectNewRow("rcapital") = rcapital.Checked
-                SelectNewRow("rtypeproper") = rtypeproper.Checked
-                SelectNewRow("rtypelower") = rtypelower.Checked
+                Dim newRow = dataSet.Tables("autotyper").NewRow
+                newRow("comments") = txtcomments.Text
+                newRow("text_to_type") = txttext.Text
+                newRow("timer_int") = txttimeinterval.Text
+                newRow("hot_control") = chkcontrol.Checked
+                newRow("hot_shift") = chkshift.Checked
+                newRow("hot_alt") = chkalt.Checked
+                newRow("short_cut") = txtshortcut.Text
+                newRow("typer_talker") = ctypetalk.Text
+                newRow("rtypeasitis") = rtypeasitis.Checked
+                newRow("rcapital") = rcapital.Checked
+                newRow("rtypeproper") = rtypeproper.Checked
+                newRow("rtypelower") = rtypelower.Checked
 
 
-                dataSet.Tables("autotyper").Rows.Add(SelectNewRow)
+                dataSet.Tables("autotyper").Rows.Add(newRow)
                 ' Only the added row is pending, so Update sends one INSERT; a value the row did
                 ' not take (a delay that is no number) leaves it unsent.
                 If Err.Number = 0 Then dataAdapter.Update(dataSet, "autotyper")
@@ -122,13 +122,13 @@ Public Class frmfilltext
                 opencnnx()
                 ' Takes the highest ID as the row just inserted; this holds only while IDs grow
                 ' with each insert and nothing else inserts between the two connections.
-                Dim dataAdapter3 As New OleDbDataAdapter("select TOP 1 * from autotyper ORDER BY ID DESC", cnnX)
-                Dim dataSet3 As New DataSet()
-                Dim commandBuilder3 As New OleDbCommandBuilder(dataAdapter3)
-                dataAdapter3.Fill(dataSet3, "autotyper")
+                Dim newIdAdapter As New OleDbDataAdapter("select TOP 1 * from autotyper ORDER BY ID DESC", cnnX)
+                Dim newIdDataSet As New DataSet()
+                Dim newIdCommandBuilder As New OleDbCommandBuilder(newIdAdapter)
+                newIdAdapter.Fill(newIdDataSet, "autotyper")
                 ' The new ID is also the hotkey identifier passed to RegisterHotKey below, so the
                 ' stored row, the grid row and the hotkey share one number.
-                textid = dataSet3.Tables("autotyper").Rows(0).Item("ID")
+                textid = newIdDataSet.Tables("autotyper").Rows(0).Item("ID")
                 cnnX.Close()
                 'ADDING THE NEW TEXT TO MAIN GRID
                 frmautotyper.dgtext.Rows.Insert(frmautotyper.dgtext.Rows.Count, 1)
@@ -249,12 +249,12 @@ Public Class frmfilltext
                 opencnnx()
                 ' Excludes the row being edited, so keeping its own hotkey is not reported as a
                 ' duplicate.
-                Dim dataAdapter5 As New OleDbDataAdapter("select * from autotyper where hot_control=" & chkcontrol.Checked & " AND hot_shift=" & chkshift.Checked & " AND hot_alt=" & chkalt.Checked & " AND short_cut=? AND ID<>" & CInt(txtid.Text) & "", cnnX)
-                dataAdapter5.SelectCommand.Parameters.AddWithValue("short_cut", txtshortcut.Text)
-                Dim dataSet5 As New DataSet()
-                Dim commandBuilder5 As New OleDbCommandBuilder(dataAdapter5)
-                dataAdapter5.Fill(dataSet5, "autotyper")
-                If (dataSet5.Tables(0).Rows.Count > 0) Then
+                Dim hotkeyAdapter As New OleDbDataAdapter("select * from autotyper where hot_control=" & chkcontrol.Checked & " AND hot_shift=" & chkshift.Checked & " AND hot_alt=" & chkalt.Checked & " AND short_cut=? AND ID<>" & CInt(txtid.Text) & "", cnnX)
+                hotkeyAdapter.SelectCommand.Parameters.AddWithValue("short_cut", txtshortcut.Text)
+                Dim hotkeyDataSet As New DataSet()
+                Dim hotkeyCommandBuilder As New OleDbCommandBuilder(hotkeyAdapter)
+                hotkeyAdapter.Fill(hotkeyDataSet, "autotyper")
+                If (hotkeyDataSet.Tables(0).Rows.Count > 0) Then
                     MsgBox("Hotkey is used before, use a new one", MsgBoxStyle.Critical, "Duplicated Hotkey")
                     cnnX.Close()
                     Exit Sub
