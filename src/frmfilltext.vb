@@ -632,18 +632,6 @@ Public Class frmfilltext
         End If
     End Sub
 
-    Private Sub txtshortcut_GotFocus(sender As Object, e As EventArgs)
-        hasfocus = True
-    End Sub
-
-    Private Sub txtshortcut_KeyPress(sender As Object, e As System.Windows.Forms.KeyPressEventArgs)
-        e.Handled = True
-    End Sub
-
-    Private Sub txtshortcut_LostFocus(sender As Object, e As EventArgs)
-        hasfocus = False
-    End Sub
-
     ''' <summary>
     ''' Paste uses no delay, so the box is disabled and keeps its last value; Typer and Talker reset
     ''' it to 50 and 0, matching the hint label.
@@ -668,18 +656,18 @@ Public Class frmfilltext
     ''' <summary>
     ''' hasfocus gates key capture in Timer1_Tick.
     ''' </summary>
-    Private Sub txtshortcut_GotFocus1(sender As Object, e As EventArgs) Handles txtshortcut.GotFocus
+    Private Sub txtshortcut_GotFocus(sender As Object, e As EventArgs) Handles txtshortcut.GotFocus
         hasfocus = True
     End Sub
 
     ''' <summary>
     ''' Typed characters are dropped, so the box shows only what the timer writes.
     ''' </summary>
-    Private Sub txtshortcut_KeyPress1(sender As Object, e As KeyPressEventArgs) Handles txtshortcut.KeyPress
+    Private Sub txtshortcut_KeyPress(sender As Object, e As KeyPressEventArgs) Handles txtshortcut.KeyPress
         e.Handled = True
     End Sub
 
-    Private Sub txtshortcut_LostFocus1(sender As Object, e As EventArgs) Handles txtshortcut.LostFocus
+    Private Sub txtshortcut_LostFocus(sender As Object, e As EventArgs) Handles txtshortcut.LostFocus
         hasfocus = False
     End Sub
 End Class
