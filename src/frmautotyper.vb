@@ -31,7 +31,7 @@ Public Class frmautotyper
     Public Overloads Shared Sub unregisterHotkeys(ByRef sourceForm As System.Windows.Forms.Form)
         UnregisterHotKey(sourceForm.Handle, 1)
     End Sub
-    Public buf_enable As Boolean
+    Public hotkeys_enabled As Boolean
     Private Const WM_HOTKEY As Integer = &H312
     Public Const MOD_ALT As Integer = &H1
     Public Const MOD_SHIFT As Integer = &H4
@@ -100,7 +100,7 @@ Public Class frmautotyper
         btndisable.Enabled = True
 
 
-        buf_enable = True
+        hotkeys_enabled = True
         fill_text_type = ""
 
         opencnnx()
@@ -192,7 +192,7 @@ Public Class frmautotyper
     End Sub
     Private Sub Timer2_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer2.Tick
         On Error Resume Next
-        If buf_enable = True Then
+        If hotkeys_enabled = True Then
 
 
             If hotkey_id = -1 Then
@@ -591,7 +591,7 @@ next_trial:
     End Sub
 
     Private Sub btnenable_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnenable.Click
-        buf_enable = True
+        hotkeys_enabled = True
         btndisable.Enabled = True
         btnenable.Enabled = False
         opencnnx()
@@ -667,7 +667,7 @@ next_trial:
 
 
     Private Sub btndisable_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btndisable.Click
-        buf_enable = False
+        hotkeys_enabled = False
         btndisable.Enabled = False
         btnenable.Enabled = Me.Enabled
         Dim i As Integer
